@@ -1,0 +1,6 @@
+Imports System.Windows.Forms
+
+Public Class LibraryListview
+    Inherits ListView
+
+End Class

@@ -1,0 +1,3 @@
+Partial Public Class Searching
+
+End Class
