@@ -49,11 +49,11 @@ Public Class IsbnTextbox
                         If i.GetDataPresent(DataFormats.Text, True) = True Then
                             sPasted = CType(i.GetData(DataFormats.Text, True), String)
                             If pISBNChecker.Parse(sPasted) = True Then
-                                If pISBNChecker.ISBNs.Length >= 1 Then
+                                If pISBNChecker.ExtractedISBNs.Length >= 1 Then
                                     ' Selecting all first makes a paste replace the whole contents
                                     ' rather than insert at the caret.
                                     Me.SelectAll()
-                                    Me.SelectedText = pISBNChecker.ISBNs(0).ISBN
+                                    Me.SelectedText = pISBNChecker.ExtractedISBNs(0).ISBN
                                     If Business.Configuration.RemoveISBNFromClipboard Then
                                         ' Optionally overwrites the clipboard with an empty string
                                         ' after a successful paste.

@@ -428,6 +428,7 @@ Public Class Main
                 .ScanDJVU = UpdateLibraryForm.DJVU_Checkbox.Checked
                 .ScanPDB = UpdateLibraryForm.PDB_Checkbox.Checked
                 .ScanPRC = UpdateLibraryForm.PRC_Checkbox.Checked
+                .ScanLRF = UpdateLibraryForm.LRF_Checkbox.Checked
             End With
             ProgressForm.ShowDialog(Me)
 

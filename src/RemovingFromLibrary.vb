@@ -60,6 +60,44 @@ Partial Public Class RemovingFromLibrary
 
 #End Region
 
+#Region " Remove Ebooks "
+
+    ''' <summary>
+    ''' Runs on its own thread. Each book in BookIdsToRemove, in order, is either kept in the
+    ''' database as inactive, with its stored cover, or deleted with its file and authors; either
+    ''' way it leaves its collections, the cache and Main's list.
+    ''' </summary>
+    Private Sub RemoveEbooks()
+        Dim UpdateProgressDelegate As UpdateProgressDelegate = AddressOf UpdateProgress
+        Dim CloseFormDelegate As SubprocedureDelegate = AddressOf CloseForm
+        Dim RemoveBookFromListviewDelegate As RemoveBookFromListviewDelegate = AddressOf Common.MainFormHandle.RemoveBookFromListview
+        Dim BookToRemove As Business.Book
+
+        For Index As Integer = 0 To pBookIdsToRemove.Length - 1
+            BookToRemove = Business.Book.Fetch(pBookIdsToRemove(Index))
+            If BookToRemove IsNot Nothing Then
+                Select Case pRemovalType
+                    Case RemovalTypeEnum.FromLibrary
+                        BookToRemove.Active = False
+                        BookToRemove.Save()
+                    Case RemovalTypeEnum.FromLibraryAndDisk
+                        System.IO.File.Delete(BookToRemove.Filename)
+                        BookToRemove.DeleteAuthors()
+                        BookToRemove.Delete()
+                End Select
+                Business.CollectionBook.Delete(BookToRemove.PKBookId)
+            End If
+            Common.ObjectCache.RemoveBook(pBookIdsToRemove(Index))
+            Common.ObjectCache.RemoveAuthors(pBookIdsToRemove(Index))
+            Me.Invoke(RemoveBookFromListviewDelegate, New Object() {pBookIdsToRemove(Index)})
+            Me.Invoke(UpdateProgressDelegate, New Object() {CInt((Index + 1) * 100 / pBookIdsToRemove.Length)})
+        Next
+
+        Me.Invoke(CloseFormDelegate)
+    End Sub
+
+#End Region
+
 #Region " Update Progress "
 
     ''' <summary>

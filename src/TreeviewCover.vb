@@ -12,6 +12,24 @@ Partial Public Class TreeviewCover
 
     End Sub
 
+    ''' <summary>
+    ''' Index of each node's image in ImageList1, which also marks the node's role. Main's Children
+    ''' and Collections views reuse the list with the fixed values 1, 2, 7, 8, 9 and 10.
+    ''' </summary>
+    Public Enum ImageIndexes
+        AutosFolder = 0
+        Library_AllBooks = 1
+        Library_Authors = 2
+        LibraryFolder = 3
+        AuthorsLeaf = 4
+        CollectionsFolder = 5
+        SearchResults = 6
+        Auto_LastRead = 7
+        Auto_MostPopular = 8
+        Auto_Newest = 9
+        CollectionsLeaf = 10
+    End Enum
+
     Private EditedNode As System.Windows.Forms.TreeNode
 
     ''' <summary>

@@ -19,6 +19,16 @@ Public Class UpdateProgress
     End Sub
 
     ''' <summary>
+    ''' Starts the update on its own thread, so the form paints and Cancel stays live while the
+    ''' engine's events come back through Invoke.
+    ''' </summary>
+    Private Sub UpdateProgress_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim UpdateThread As New System.Threading.Thread(AddressOf _LibraryEngine.UpdateLibrary)
+        UpdateThread.Name = "UpdateLibraryThread"
+        UpdateThread.Start()
+    End Sub
+
+    ''' <summary>
     ''' Cancel is disabled so it can't be sent twice; it stays in place until the engine reports
     ''' halted or complete.
     ''' </summary>
