@@ -6,7 +6,7 @@ Public Class TopBar
     Inherits UserControl
 
 #Region " Properties "
-    Private pText As String
+    Private pText As String = String.Empty
     ''' <summary>
     ''' Kept in pText rather than the base Text and drawn by the Paint handler. Invalidate makes a
     ''' change show.

@@ -1,0 +1,26 @@
+''' <summary>
+''' The start: the integrity check, and opening the library behind it.
+''' </summary>
+Public Class StartTests
+
+    <Fact>
+    Public Sub CheckHashAcceptsTheStoredUrlHashAndRefusesThePlaceholderTag()
+        Assert.True(Common.CheckHash(Common.AmazonComUrl, "zSsAlGzbS5NGo/JAS5dOVA=="))
+        Assert.False(Common.CheckHash(Common.AmazonComAffId, "YOUR-ASSOCIATE-TAG-20-HASH"))
+    End Sub
+
+    <Fact>
+    Public Sub OpeningANewLibraryShowsAnEmptyTopBarAndTheFixedTree()
+        NewLibrary()
+        Using MainForm As Main = OpenMain()
+            Assert.Equal("0 Books in Library - 0.0 gb", MainForm.TopBar1.Text)
+            Dim Roots As New ArrayList
+            For Each Node As TreeNode In MainForm.TreeviewCover1.TreeView1.Nodes
+                Roots.Add(Node.Text)
+            Next
+            Assert.Equal(New Object() {"Auto Collections", "Library", "My Collections", "Search Results"}, Roots.ToArray())
+            Assert.Same(MainForm.TreeviewCover1.AllBooksNode, MainForm.TreeviewCover1.TreeView1.SelectedNode)
+        End Using
+    End Sub
+
+End Class
