@@ -24,7 +24,7 @@ Public Class UpdateLibrary
     Private Sub UpdateLibrary_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Display only: the list allows no selection, and locations are edited from
         ' Tools/Preferences.
-        LocationsToScan_Listbox.DataSource = Business.Configuration.EbookLocations
+        LocationsToScan_Listbox.Items.AddRange(Business.Configuration.EbookLocations)
         AddPreviouslyDeleted_Checkbox.Checked = Business.Configuration.UpdateLibraryOptions.AddPreviouslyDeleted
         ExtractISBNFromFilename_Checkbox.Checked = Business.Configuration.UpdateLibraryOptions.ExtractIsbnFromFilename
 

@@ -69,22 +69,48 @@ Public Module TestLibrary
     End Function
 
     ''' <summary>
-    ''' Runs Action on the first visible open form whose type is named TypeName, from a timer on the
-    ''' UI thread, so a test can answer a modal dialog that the code under test shows.
+    ''' Runs Action once Condition holds, from a timer on the UI thread, so a test can act inside the
+    ''' modal loop of a dialog that the code under test shows.
     ''' </summary>
-    Public Sub WhenShown(ByVal TypeName As String, ByVal Action As Action(Of Form))
+    Public Sub WhenTrue(ByVal Condition As Func(Of Boolean), ByVal Action As Action)
         Dim Poll As New Timer
         Poll.Interval = 50
         AddHandler Poll.Tick, Sub()
-                                  For Each OpenForm As Form In Application.OpenForms
-                                      If OpenForm.GetType().Name = TypeName AndAlso OpenForm.Visible Then
-                                          Poll.Stop()
-                                          Action(OpenForm)
-                                          Exit For
-                                      End If
-                                  Next
+                                  If Condition() Then
+                                      Poll.Stop()
+                                      Action()
+                                  End If
                               End Sub
         Poll.Start()
+    End Sub
+
+    ''' <summary>
+    ''' The first visible open form whose type is named TypeName, or Nothing.
+    ''' </summary>
+    Public Function FindForm(ByVal TypeName As String) As Form
+        For Each OpenForm As Form In Application.OpenForms
+            If OpenForm.GetType().Name = TypeName AndAlso OpenForm.Visible Then Return OpenForm
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>
+    ''' Runs Action on the form named TypeName once it shows.
+    ''' </summary>
+    Public Sub WhenShown(ByVal TypeName As String, ByVal Action As Action(Of Form))
+        WhenTrue(Function() FindForm(TypeName) IsNot Nothing, Sub() Action(FindForm(TypeName)))
+    End Sub
+
+    ''' <summary>
+    ''' Lets the UI thread run until Condition holds, or fails after ten seconds.
+    ''' </summary>
+    Public Sub WaitFor(ByVal Condition As Func(Of Boolean))
+        Dim Deadline As Date = Date.Now.AddSeconds(10)
+        Do Until Condition()
+            If Date.Now > Deadline Then Throw New TimeoutException()
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop
     End Sub
 
     ''' <summary>

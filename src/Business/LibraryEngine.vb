@@ -382,7 +382,7 @@ Namespace Business
                         ' Fire event
                         RaiseEvent LibraryCheck(Files.Item(Counter), Counter + 1)
 
-                        Book = Book.Fetch(Files.Item(Counter))
+                        Book = Book.Fetch(CStr(Files.Item(Counter)))
 
                         ' Is it new?
                         If Book Is Nothing Then
