@@ -1,0 +1,131 @@
+Imports Microsoft.Win32
+
+''' <summary>
+''' The jobs a user runs from Main: search, open, edit, collections and preferences.
+''' </summary>
+Public Class JobTests
+
+    <Fact>
+    Public Sub SearchListsTitleMatchesAndEmptyTextSearchesNothing()
+        Dim Folder As String = NewLibrary()
+        AddBook(NewEbook(Folder, "a.pdf"), "Garden Birds")
+        AddBook(NewEbook(Folder, "b.pdf"), "Sea Fish")
+        Using MainForm As Main = OpenMain()
+            MainForm.TopBar1.Search_Textbox.Text = "bird"
+            MainForm.TopBar1.Search_Button.PerformClick()
+            Assert.Same(MainForm.TreeviewCover1.SearchResultsNode, MainForm.TreeviewCover1.TreeView1.SelectedNode)
+            Assert.Equal(1, MainForm.Library_Listview.Items.Count)
+            Assert.Equal("Garden Birds", MainForm.Library_Listview.Items(0).SubItems(2).Text)
+            MainForm.TreeviewCover1.SelectNode(eNodeSelection.AllBooks)
+            MainForm.TopBar1.Search_Button.PerformClick()
+            Assert.Same(MainForm.TreeviewCover1.AllBooksNode, MainForm.TreeviewCover1.TreeView1.SelectedNode)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub OpeningABookCountsTheReadInTheDatabaseAndTheCache()
+        Dim Folder As String = NewLibrary()
+        Dim Opened As Book = AddBook(NewEbook(Folder, "a.pdf"))
+        Using MainForm As Main = OpenMain()
+            MainForm.Library_Listview.Items(0).Selected = True
+            MainForm.Open_MenuItem.PerformClick()
+            Dim Stored As Book = Book.Fetch(Opened.PKBookId)
+            Assert.Equal(1, Stored.ReadCount)
+            Assert.Equal(Date.Today, Stored.LastRead.Date)
+            Assert.Equal(1, Common.ObjectCache.FindBook(Opened.PKBookId).ReadCount)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EditSavesTitleAndAuthorsAndRefusesAnInvalidIsbn()
+        Dim Folder As String = NewLibrary()
+        Dim Edited As Book = AddBook(NewEbook(Folder, "a.pdf"))
+        Using MainForm As Main = OpenMain()
+            MainForm.Library_Listview.Items(0).Selected = True
+            Dim Refused As ArrayList = Nothing
+            WhenShown("EditBookInformation", Sub(Dialog As Form)
+                                                 Dim Editor As EditBookInformation = DirectCast(Dialog, EditBookInformation)
+                                                 Editor.ISBN_IsbnTextbox.Text = "0306406153"
+                                                 Refused = AnswerMessageBox(DialogResult.OK)
+                                                 Editor.Save_Button.PerformClick()
+                                                 Editor.ISBN_IsbnTextbox.Text = "0306406152"
+                                                 Editor.Title_DefaultValueTextbox.Text = "New Title"
+                                                 Editor.Author_Textbox.Text = "Ann"
+                                                 Editor.AddAuthor_Button.PerformClick()
+                                                 Editor.Save_Button.PerformClick()
+                                             End Sub)
+            MainForm.EditBookInformation_MenuItem.PerformClick()
+            Assert.Equal("ISBN is invalid.", Refused(0))
+            Dim Stored As Book = Book.Fetch(Edited.PKBookId)
+            Assert.Equal("New Title", Stored.Title)
+            Assert.Equal("0306406152", Stored.ISBN)
+            Assert.Equal("Ann", Stored.FetchAuthors()(0).Name)
+            Assert.Equal("New Title", MainForm.Library_Listview.Items(0).SubItems(2).Text)
+            Assert.Equal("Ann", MainForm.Library_Listview.Items(0).SubItems(3).Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub BooksAddedToACollectionAreListedOnceAndRemovedFromItAlone()
+        Dim Folder As String = NewLibrary()
+        Dim Member As Book = AddBook(NewEbook(Folder, "a.pdf"))
+        Dim Shelf As New Business.Collection()
+        Shelf.Name = "Shelf"
+        Dim ShelfId As Integer = Shelf.Save()
+        Using MainForm As Main = OpenMain()
+            For Each Attempt As Integer In {1, 2}
+                MainForm.TreeviewCover1.SelectNode(eNodeSelection.AllBooks)
+                MainForm.Library_Listview.Items(0).Selected = True
+                WhenShown("AddToCollection", Sub(Dialog As Form)
+                                                 Dim Chooser As AddToCollection = DirectCast(Dialog, AddToCollection)
+                                                 Chooser.Collections_Listbox.SelectedIndex = 0
+                                                 Chooser.Ok_Button.PerformClick()
+                                             End Sub)
+                MainForm.AddToCollection_MenuItem.PerformClick()
+            Next
+            Assert.Equal(1, Business.Collection.Fetch(ShelfId).Items)
+
+            MainForm.TreeviewCover1.SelectCollectionNode(ShelfId)
+            Assert.Equal(1, MainForm.Library_Listview.Items.Count)
+            MainForm.Library_Listview.Items(0).Selected = True
+            AnswerMessageBox(DialogResult.OK)
+            MainForm.RemoveFromThisCollection_MenuItem.PerformClick()
+            Assert.Equal(0, MainForm.Library_Listview.Items.Count)
+            Assert.Equal(0, Business.Collection.Fetch(ShelfId).Items)
+            Assert.True(Book.Fetch(Member.PKBookId).Active)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PreferencesAreSavedAndReadBackAndGridlinesApplyAtOnce()
+        NewLibrary()
+        Using MainForm As Main = OpenMain()
+            WhenShown("Preferences", Sub(Dialog As Form)
+                                         Dim Options As Preferences = DirectCast(Dialog, Preferences)
+                                         Options.UK_Radio.Checked = True
+                                         Options.UseGridlines_Checkbox.Checked = True
+                                         Options.Hyphen_Radio.Checked = True
+                                         Options.AccessKey_Textbox.Text = New String("k"c, 32)
+                                         Options.Save_Button.PerformClick()
+                                         Options.Close()
+                                     End Sub)
+            MainForm.Preferences_MenuItem.PerformClick()
+            Assert.True(MainForm.Library_Listview.GridLines)
+        End Using
+        Configuration.Location = Configuration.eLocation.WD
+        Configuration.UseGridlines = False
+        Configuration.MissingInformationIndicator = Configuration.eMissingInformationIndicator.NA
+        Configuration.AccessKey = String.Empty
+        Configuration.Load()
+        Assert.Equal(Configuration.eLocation.UK, Configuration.Location)
+        Assert.True(Configuration.UseGridlines)
+        Assert.Equal("-", Common.BlankField())
+        Assert.Equal(New String("k"c, 32), Configuration.AccessKey)
+        Registry.CurrentUser.DeleteSubKeyTree("SOFTWARE\MyEbookLibrary", False)
+        Configuration.Location = Configuration.eLocation.WD
+        Configuration.UseGridlines = False
+        Configuration.MissingInformationIndicator = Configuration.eMissingInformationIndicator.NA
+        Configuration.AccessKey = String.Empty
+    End Sub
+
+End Class
