@@ -66,6 +66,31 @@ Public Class JobTests
     End Sub
 
     <Fact>
+    Public Sub ADuplicateIsbnAsksAndReviseKeepsEditingWhileRemoveExistingSaves()
+        Dim Folder As String = NewLibrary()
+        Dim Existing As Book = AddBook(NewEbook(Folder, "a.pdf"), "Existing", "0306406152")
+        Dim Changed As Book = AddBook(NewEbook(Folder, "b.pdf"), "Changed")
+        Using MainForm As Main = OpenMain()
+            MainForm.Library_Listview.Items(0).Selected = True
+            Dim StillEditing As Boolean
+            WhenShown("EditBookInformation", Sub(Dialog As Form)
+                                                 Dim Editor As EditBookInformation = DirectCast(Dialog, EditBookInformation)
+                                                 Editor.ISBN_IsbnTextbox.Text = "0306406152"
+                                                 WhenShown("DuplicateChoice", Sub(Choice As Form) DirectCast(Choice, DuplicateChoice).GoBackAndRevise_Button.PerformClick())
+                                                 Editor.Save_Button.PerformClick()
+                                                 StillEditing = Editor.Visible AndAlso Book.Fetch(Changed.PKBookId).ISBN = String.Empty
+                                                 WhenShown("DuplicateChoice", Sub(Choice As Form) DirectCast(Choice, DuplicateChoice).RemoveExistingBook_Button.PerformClick())
+                                                 WhenShown("RemoveFromLibrary", Sub(Confirm As Form) DirectCast(Confirm, RemoveFromLibrary).Okay_Button.PerformClick())
+                                                 Editor.Save_Button.PerformClick()
+                                             End Sub)
+            MainForm.EditBookInformation_MenuItem.PerformClick()
+            Assert.True(StillEditing)
+            Assert.False(Book.Fetch(Existing.PKBookId).Active)
+            Assert.Equal("0306406152", Book.Fetch(Changed.PKBookId).ISBN)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub BooksAddedToACollectionAreListedOnceAndRemovedFromItAlone()
         Dim Folder As String = NewLibrary()
         Dim Member As Book = AddBook(NewEbook(Folder, "a.pdf"))
