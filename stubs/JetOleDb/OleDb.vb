@@ -63,35 +63,13 @@ Namespace System.Data.OleDb
 
     End Class
 
+    ''' <summary>
+    ''' Only the value is kept: parameters bind by position, whatever name and type they were added
+    ''' under.
+    ''' </summary>
     Public Class OleDbParameter
 
-        Private pParameterName As String
-        Private pOleDbType As OleDbType
         Private pValue As Object
-
-        Public Sub New(ByVal ParameterName As String, ByVal Type As OleDbType, ByVal Value As Object)
-            pParameterName = ParameterName
-            pOleDbType = Type
-            pValue = Value
-        End Sub
-
-        Public Property ParameterName() As String
-            Get
-                Return pParameterName
-            End Get
-            Set(ByVal Value As String)
-                pParameterName = Value
-            End Set
-        End Property
-
-        Public Property OleDbType() As OleDbType
-            Get
-                Return pOleDbType
-            End Get
-            Set(ByVal Value As OleDbType)
-                pOleDbType = Value
-            End Set
-        End Property
 
         Public Property Value() As Object
             Get
@@ -109,13 +87,14 @@ Namespace System.Data.OleDb
         Private pItems As New ArrayList
 
         Public Function Add(ByVal ParameterName As String, ByVal Type As OleDbType) As OleDbParameter
-            Dim Parameter As New OleDbParameter(ParameterName, Type, Nothing)
+            Dim Parameter As New OleDbParameter
             pItems.Add(Parameter)
             Return Parameter
         End Function
 
         Public Function Add(ByVal ParameterName As String, ByVal Value As Object) As OleDbParameter
-            Dim Parameter As New OleDbParameter(ParameterName, OleDbType.VarChar, Value)
+            Dim Parameter As New OleDbParameter
+            Parameter.Value = Value
             pItems.Add(Parameter)
             Return Parameter
         End Function
