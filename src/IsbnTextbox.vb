@@ -73,6 +73,15 @@ Public Class IsbnTextbox
 
     End Sub
 
+    ''' <summary>
+    ''' Sends WM_PASTE to this control, as the Windows edit control's Paste does, so that every
+    ''' paste goes through the ISBN filter in WndProc.
+    ''' </summary>
+    Public Shadows Sub Paste()
+        Dim PasteMessage As Message = Message.Create(Me.Handle, WM_PASTE, IntPtr.Zero, IntPtr.Zero)
+        WndProc(PasteMessage)
+    End Sub
+
     Private Sub PasteEventTextbox_KeyDown( _
         ByVal sender As Object, _
         ByVal e As System.Windows.Forms.KeyEventArgs) _
@@ -81,8 +90,10 @@ Public Class IsbnTextbox
             MyBase.Copy()
         End If
         ' Paste sends WM_PASTE, so the keyboard shortcut also goes through the ISBN filter above.
+        ' Handled keeps the base control from pasting the clipboard text unfiltered as well.
         If e.Control And e.KeyCode = Keys.V Then
-            MyBase.Paste()
+            Me.Paste()
+            e.Handled = True
         End If
     End Sub
 

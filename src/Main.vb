@@ -771,10 +771,10 @@ Public Class Main
         ByVal e As System.Windows.Forms.ItemDragEventArgs _
         ) Handles Library_Listview.ItemDrag
 
-        ' Only book rows can be dragged, and the drop target receives the whole selection with a
-        ' Link effect.
+        ' Only book rows can be dragged, and the drop target receives the whole selection with the
+        ' Copy effect that a collection node accepts in TreeviewCover's DragOver.
         If pView <> eView.BookDetails Then Exit Sub
-        Library_Listview.DoDragDrop(Library_Listview.SelectedItems, DragDropEffects.Link)
+        Library_Listview.DoDragDrop(Library_Listview.SelectedItems, DragDropEffects.Copy)
 
     End Sub
 
@@ -858,7 +858,7 @@ Public Class Main
     Private Sub Help_MenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Help_MenuItem.Click
 
         'Open manual pdf
-        OpenBook(String.Format("{0}\Manual\MyEbookLibraryManual.pdf", System.Windows.Forms.Application.StartupPath.TrimEnd("\".ToCharArray)), False)
+        OpenBook(IO.Path.Combine(System.Windows.Forms.Application.StartupPath, "Manual", "MyEbookLibraryManual.pdf"), False)
 
     End Sub
 

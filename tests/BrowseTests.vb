@@ -28,7 +28,7 @@ Public Class BrowseTests
             MainForm.TreeviewCover1.SelectNode(eNodeSelection.AutoCollections)
             Assert.Equal(3, MainForm.Library_Listview.Items.Count)
             MainForm.Library_Listview.Items(2).Selected = True
-            GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(MainForm.Library_Listview, New Object() {New KeyEventArgs(Keys.Enter)})
+            RaiseOn(MainForm.Library_Listview, "OnKeyDown", New KeyEventArgs(Keys.Enter))
             Assert.Same(MainForm.TreeviewCover1.NewestNode, MainForm.TreeviewCover1.TreeView1.SelectedNode)
         End Using
     End Sub

@@ -122,6 +122,34 @@ Public Class JobTests
     End Sub
 
     <Fact>
+    Public Sub BuyPrintEditionHandsTheAmazonSearchForTheLocaleToTheOpenerAndExitClosesMain()
+        Dim Folder As String = NewLibrary()
+        AddBook(NewEbook(Folder, "a.pdf"), "Garden Birds", "0306406152")
+        ' Mono runs the file it is given, looked up from the working directory; a script at the
+        ' path the URL names stands in for the desktop's opener and leaves a mark when run.
+        Dim Opener As String = Path.Combine(Folder, "http:", "www.amazon.co.uk", "gp", "search?ie=UTF8&keywords=0306406152&tag=YOUR-ASSOCIATE-TAG-21&index=books&linkCode=ur2&camp=1634&creative=6738")
+        Directory.CreateDirectory(Path.GetDirectoryName(Opener))
+        File.WriteAllText(Opener, "#!/bin/sh" & vbLf & "touch """ & Folder & "/opened""" & vbLf)
+        Diagnostics.Process.Start("chmod", "+x """ & Opener & """").WaitForExit()
+        Dim WorkingDirectory As String = Environment.CurrentDirectory
+        Configuration.Location = Configuration.eLocation.UK
+        Using MainForm As Main = OpenMain()
+            Environment.CurrentDirectory = Folder
+            MainForm.Library_Listview.Items(0).Selected = True
+            Assert.True(MainForm.TreeviewCover1.HoverButton1.Visible)
+            RaiseOn(MainForm.TreeviewCover1.HoverButton1, "OnClick", EventArgs.Empty)
+            Environment.CurrentDirectory = WorkingDirectory
+            Configuration.Location = Configuration.eLocation.WD
+            WaitFor(Function() File.Exists(Path.Combine(Folder, "opened")))
+
+            WhenShown("About", Sub(Dialog As Form) Dialog.Close())
+            MainForm.About_MenuItem.PerformClick()
+            MainForm.Exit_MenuItem.PerformClick()
+            Assert.False(MainForm.Visible)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub PreferencesAreSavedAndReadBackAndGridlinesApplyAtOnce()
         NewLibrary()
         Using MainForm As Main = OpenMain()

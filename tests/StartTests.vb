@@ -23,4 +23,21 @@ Public Class StartTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub WithTheSplashOffLoadingLibraryFillsTheCacheBeforeAllBooksShows()
+        Dim Folder As String = NewLibrary()
+        AddBook(NewEbook(Folder, "a.pdf"), "Garden Birds")
+        Common.ObjectCache = New Cache()
+        Configuration.DisplaySplash = False
+        Configuration.Save()
+        Configuration.DisplaySplash = True
+        Using MainForm As Main = OpenMain()
+            Assert.False(Configuration.DisplaySplash)
+            Assert.Equal(1, Common.ObjectCache.Books.Count)
+            Assert.Equal("1 Books in Library - 0.0 gb", MainForm.TopBar1.Text)
+            Assert.Equal("Garden Birds", MainForm.Library_Listview.Items(0).SubItems(2).Text)
+        End Using
+        Configuration.DisplaySplash = True
+    End Sub
+
 End Class

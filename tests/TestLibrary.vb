@@ -114,6 +114,14 @@ Public Module TestLibrary
     End Sub
 
     ''' <summary>
+    ''' Calls a control's protected On... method, as the control does when Windows reports the
+    ''' event (a key, a click, a finished label edit, a drag).
+    ''' </summary>
+    Public Sub RaiseOn(ByVal Target As Control, ByVal Method As String, ByVal Args As EventArgs)
+        Target.GetType().GetMethod(Method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Target, New Object() {Args})
+    End Sub
+
+    ''' <summary>
     ''' Answers the next message box with Result and returns, once it has been shown, the text it
     ''' showed through the returned list.
     ''' </summary>
