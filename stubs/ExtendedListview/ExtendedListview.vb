@@ -17,6 +17,10 @@ Public Class ExtendedListview
     Private pUsePermanentHighlight As Boolean = False
     Private pPermanentHighlightBackColor As Color = SystemColors.Highlight
     Private pPermanentHighlightForeColor As Color = SystemColors.HighlightText
+    ''' <summary>
+    ''' The own text colour of each cell that shows the permanent highlight, given back when it ends.
+    ''' </summary>
+    Private pHighlightedForeColors As New Hashtable
     Private pGroups As ExtendedListviewGroupCollection
     ''' <summary>
     ''' The header that carries the sort mark, and its text without the mark.
@@ -143,7 +147,13 @@ Public Class ExtendedListview
             Item.BackColor = Back
             For Each Subitem As ListViewItem.ListViewSubItem In Item.SubItems
                 Subitem.BackColor = Back
-                If Highlight AndAlso Item.Selected Then Subitem.ForeColor = Fore
+                If Highlight AndAlso Item.Selected Then
+                    If Not pHighlightedForeColors.ContainsKey(Subitem) Then pHighlightedForeColors.Add(Subitem, Subitem.ForeColor)
+                    Subitem.ForeColor = Fore
+                ElseIf pHighlightedForeColors.ContainsKey(Subitem) Then
+                    Subitem.ForeColor = CType(pHighlightedForeColors(Subitem), Color)
+                    pHighlightedForeColors.Remove(Subitem)
+                End If
             Next
         Next
         MyBase.EndUpdate()
