@@ -858,7 +858,7 @@ Public Class Main
     Private Sub Help_MenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Help_MenuItem.Click
 
         'Open manual pdf
-        OpenBook(IO.Path.Combine(System.Windows.Forms.Application.StartupPath, "Manual", "MyEbookLibraryManual.pdf"), False)
+        OpenBook(String.Format("{0}\Manual\MyEbookLibraryManual.pdf", System.Windows.Forms.Application.StartupPath.TrimEnd("\".ToCharArray)), False)
 
     End Sub
 

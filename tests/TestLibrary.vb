@@ -42,6 +42,10 @@ Public Module TestLibrary
             .TreeviewCover1.Width = Configuration.TreeWidth
         End With
         Common.MainFormHandle.Show()
+        ' Mono's Form.Dispose lets go of only every other owned dialog; the others keep Main as
+        ' their owner and, when finalized later, lay out the disposed Main and throw on the
+        ' finalizer thread. A disposed Main therefore lays out nothing.
+        AddHandler Common.MainFormHandle.Disposed, Sub(Sender As Object, e As EventArgs) DirectCast(Sender, Control).SuspendLayout()
         Application.DoEvents()
         Return Common.MainFormHandle
     End Function
