@@ -37,7 +37,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub EditSavesTitleAndAuthorsAndRefusesAnInvalidIsbn()
+    Public Sub EditSavesEachFieldAndTheAuthorsAndRefusesAnInvalidIsbn()
         Dim Folder As String = NewLibrary()
         Dim Edited As Book = AddBook(NewEbook(Folder, "a.pdf"))
         Using MainForm As Main = OpenMain()
@@ -52,6 +52,9 @@ Public Class JobTests
                                                  Editor.Title_DefaultValueTextbox.Text = "New Title"
                                                  Editor.Author_Textbox.Text = "Ann"
                                                  Editor.AddAuthor_Button.PerformClick()
+                                                 Editor.Publisher_Textbox.Text = "Sea Press"
+                                                 Editor.Year_DateTimePicker.Value = New Date(1999, 1, 1)
+                                                 Editor.Year_DateTimePicker.Checked = True
                                                  Editor.Save_Button.PerformClick()
                                              End Sub)
             MainForm.EditBookInformation_MenuItem.PerformClick()
@@ -60,6 +63,8 @@ Public Class JobTests
             Assert.Equal("New Title", Stored.Title)
             Assert.Equal("0306406152", Stored.ISBN)
             Assert.Equal("Ann", Stored.FetchAuthors()(0).Name)
+            Assert.Equal("Sea Press", Stored.Publisher)
+            Assert.Equal(1999, CInt(Stored.Year))
             Assert.Equal("New Title", MainForm.Library_Listview.Items(0).SubItems(2).Text)
             Assert.Equal("Ann", MainForm.Library_Listview.Items(0).SubItems(3).Text)
         End Using
@@ -147,6 +152,70 @@ Public Class JobTests
             MainForm.Exit_MenuItem.PerformClick()
             Assert.False(MainForm.Visible)
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub ProxyAndAccessKeyAreValidatedAndALocationGoesOnlyWhenConfirmed()
+        NewLibrary()
+        Configuration.EbookLocations = New String() {"/books/a", "/books/b"}
+        Dim Refused As New ArrayList
+        Dim SavedWithBadProxy As Boolean
+        Using MainForm As Main = OpenMain()
+            WhenShown("Preferences", Sub(Dialog As Form)
+                                         Dim Options As Preferences = DirectCast(Dialog, Preferences)
+                                         Options.TabControl1.SelectedTab = Options.LibraryLocations_TabPage
+                                         Options.EbookLocations_Listbox.SelectedIndex = 0
+                                         AnswerMessageBox(DialogResult.No)
+                                         Options.Remove_Button.PerformClick()
+                                         Refused.Add(Options.EbookLocations_Listbox.Items.Count)
+                                         AnswerMessageBox(DialogResult.Yes)
+                                         Options.Remove_Button.PerformClick()
+                                         Options.UseProxy_Checkbox.Checked = True
+                                         Options.UseCustomProxySettings_Radio.Checked = True
+                                         For Each Entry As TextBox In New TextBox() {Options.Address_Textbox, Options.Port_Textbox, Options.AccessKey_Textbox}
+                                             Entry.Text = If(Entry Is Options.Port_Textbox, "70000", "not a host!")
+                                             Dim Check As New ComponentModel.CancelEventArgs
+                                             RaiseOn(Entry, "OnValidating", Check)
+                                             Refused.Add(Check.Cancel)
+                                         Next
+                                         Options.Save_Button.PerformClick()
+                                         SavedWithBadProxy = Configuration.UseProxy
+                                         Options.Address_Textbox.Text = "127.0.0.1"
+                                         Options.Port_Textbox.Text = "8123"
+                                         Options.AccessKey_Textbox.Text = String.Empty
+                                         For Each Entry As TextBox In New TextBox() {Options.Address_Textbox, Options.Port_Textbox}
+                                             RaiseOn(Entry, "OnValidating", New ComponentModel.CancelEventArgs)
+                                             RaiseOn(Entry, "OnValidated", EventArgs.Empty)
+                                         Next
+                                         Options.DisplaySplashScreen_Checkbox.Checked = False
+                                         Options.RemoveISBNFromClipboard_Checkbox.Checked = False
+                                         Options.SearchFilePathForSearchText_Checkbox.Checked = True
+                                         Options.Save_Button.PerformClick()
+                                         Options.Close()
+                                     End Sub)
+            MainForm.Preferences_MenuItem.PerformClick()
+        End Using
+        Configuration.UseProxy = False
+        Configuration.EbookLocations = Nothing
+        Configuration.Load()
+        Try
+            Assert.Equal(New Object() {2, True, True, True}, Refused.ToArray())
+            Assert.False(SavedWithBadProxy)
+            Assert.True(Configuration.UseProxy)
+            Assert.Equal("127.0.0.1", Configuration.ProxyAddress)
+            Assert.Equal(8123, Configuration.ProxyPort)
+            Assert.Equal(New String() {"/books/b"}, Configuration.EbookLocations)
+            Assert.False(Configuration.DisplaySplash)
+            Assert.False(Configuration.RemoveISBNFromClipboard)
+            Assert.True(Configuration.SearchFilePathForSearchText)
+        Finally
+            Registry.CurrentUser.DeleteSubKeyTree("SOFTWARE\MyEbookLibrary", False)
+            Configuration.UseProxy = False
+            Configuration.EbookLocations = Nothing
+            Configuration.DisplaySplash = True
+            Configuration.RemoveISBNFromClipboard = True
+            Configuration.SearchFilePathForSearchText = False
+        End Try
     End Sub
 
     <Fact>
