@@ -39,6 +39,17 @@ Public Class UpdateTests
     End Function
 
     <Fact>
+    Public Sub WithNoLocationsUpdateLibraryOnlySaysSo()
+        NewLibrary()
+        Using MainForm As Main = OpenMain()
+            Dim Shown As ArrayList = AnswerMessageBox(DialogResult.OK)
+            MainForm.UpdateLibrary_MenuItem.PerformClick()
+            Assert.StartsWith("No Ebook locations are defined.", CStr(Shown(0)))
+            Assert.Null(FindForm("UpdateLibrary"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub AnUpdateAddsTheTickedTypesTakesTheIsbnFromTheNameAndDropsMissingFiles()
         Dim Folder As String = NewLibrary()
         Dim Books As String = Directory.CreateDirectory(Path.Combine(Folder, "books")).FullName
