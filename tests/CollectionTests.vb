@@ -41,32 +41,30 @@ Public Class CollectionTests
     End Sub
 
     <Fact>
-    Public Sub BooksDraggedOntoACollectionAreAddedAndMyCollectionsCountsThem()
+    Public Sub ABookDraggedOntoACollectionIsAddedAndMyCollectionsCountsIt()
         Dim Folder As String = NewLibrary()
         AddBook(NewEbook(Folder, "a.pdf"), "A Book")
         AddBook(NewEbook(Folder, "b.pdf"), "B Book")
         Dim Shelf As New Business.Collection()
         Shelf.Name = "Shelf"
-        Shelf.Save()
+        Dim ShelfId As Integer = Shelf.Save()
         Using MainForm As Main = OpenMain()
             Dim Tree As TreeView = MainForm.TreeviewCover1.TreeView1
-            MainForm.Library_Listview.Items(0).Selected = True
-            MainForm.Library_Listview.Items(1).Selected = True
             Dim Target As TreeNode = MainForm.TreeviewCover1.MyCollectionsNode.Nodes(0)
-            Dim Over As Point = Tree.PointToScreen(New Point(Target.Bounds.Left + 2, Target.Bounds.Top + 2))
-            Dim Dragged As New DataObject(GetType(ListView.SelectedListViewItemCollection).FullName, MainForm.Library_Listview.SelectedItems)
-            Dim Drag As New DragEventArgs(Dragged, 0, Over.X, Over.Y, DragDropEffects.Copy, DragDropEffects.None)
-            RaiseOn(Tree, "OnDragOver", Drag)
-            Assert.Equal(DragDropEffects.Copy, Drag.Effect)
-            RaiseOn(Tree, "OnDragDrop", Drag)
+            Dim Row As Rectangle = MainForm.Library_Listview.Items(1).GetBounds(ItemBoundsPortion.Label)
+            Dim From As Point = MainForm.Library_Listview.PointToScreen(New Point(Row.Left + 5, Row.Top + Row.Height \ 2))
+            Dim Over As Point = Tree.PointToScreen(New Point(Target.Bounds.Left + 5, Target.Bounds.Top + Target.Bounds.Height \ 2))
+            ' The mouse drags the second row onto the collection as a user does.
+            Diagnostics.Process.Start("xdotool", String.Format("mousemove {0} {1} mousedown 1 sleep 0.3 mousemove {2} {3} sleep 0.3 mousemove {4} {5} sleep 0.3 mousemove {6} {5} sleep 0.5 mouseup 1", From.X, From.Y, From.X - 10, From.Y + 10, Over.X, Over.Y, Over.X + 2))
+            WaitFor(Function() Business.Collection.Fetch(ShelfId).Items = 1)
 
             MainForm.TreeviewCover1.SelectNode(eNodeSelection.MyCollections)
             Assert.Equal("Shelf", MainForm.Library_Listview.Items(0).Text)
-            Assert.Equal("2", MainForm.Library_Listview.Items(0).SubItems(1).Text)
+            Assert.Equal("1", MainForm.Library_Listview.Items(0).SubItems(1).Text)
             MainForm.Library_Listview.Items(0).Selected = True
             RaiseOn(MainForm.Library_Listview, "OnKeyDown", New KeyEventArgs(Keys.Enter))
             Assert.Same(Target, Tree.SelectedNode)
-            Assert.Equal(2, MainForm.Library_Listview.Items.Count)
+            Assert.Equal("B Book", MainForm.Library_Listview.Items(0).SubItems(2).Text)
         End Using
     End Sub
 

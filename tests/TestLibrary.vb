@@ -42,10 +42,6 @@ Public Module TestLibrary
             .TreeviewCover1.Width = Configuration.TreeWidth
         End With
         Common.MainFormHandle.Show()
-        ' Mono's Form.Dispose lets go of only every other owned dialog; the others keep Main as
-        ' their owner and, when finalized later, lay out the disposed Main and throw on the
-        ' finalizer thread. A disposed Main therefore lays out nothing.
-        AddHandler Common.MainFormHandle.Disposed, Sub(Sender As Object, e As EventArgs) DirectCast(Sender, Control).SuspendLayout()
         Application.DoEvents()
         Return Common.MainFormHandle
     End Function
@@ -99,10 +95,15 @@ Public Module TestLibrary
     End Function
 
     ''' <summary>
-    ''' Runs Action on the form named TypeName once it shows.
+    ''' Runs Action on the form named TypeName once it shows. The form is left out of finalization:
+    ''' under Mono a dialog that still owns a closed message box lays itself out when finalized,
+    ''' after its fonts were, and the exception on the finalizer thread ends the test run.
     ''' </summary>
     Public Sub WhenShown(ByVal TypeName As String, ByVal Action As Action(Of Form))
-        WhenTrue(Function() FindForm(TypeName) IsNot Nothing, Sub() Action(FindForm(TypeName)))
+        WhenTrue(Function() FindForm(TypeName) IsNot Nothing, Sub()
+                                                                 GC.SuppressFinalize(FindForm(TypeName))
+                                                                 Action(FindForm(TypeName))
+                                                             End Sub)
     End Sub
 
     ''' <summary>
