@@ -18,7 +18,7 @@ Public Class LookupTests
         Free.Start()
         Dim Port As Integer = CType(Free.LocalEndpoint, Net.IPEndPoint).Port
         Free.Stop()
-        Dim Service As Process = Process.Start(New ProcessStartInfo("mono", String.Format("""{0}"" {1} ""{2}""", Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "IsbnLookupService.exe"), Port, Catalogue)) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim Service As Process = Process.Start(New ProcessStartInfo("mono", String.Format("""{0}"" {1} ""{2}""", Path.Combine(Path.GetDirectoryName(GetType(TestLibrary).Assembly.Location), "IsbnLookupService.exe"), Port, Catalogue)) With {.UseShellExecute = False, .RedirectStandardOutput = True})
         Try
             Service.StandardOutput.ReadLine()
             Configuration.UseProxy = True

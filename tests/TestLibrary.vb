@@ -16,7 +16,7 @@ Public Module TestLibrary
     Public Function NewLibrary() As String
         Dim Folder As String = Path.Combine(Path.GetTempPath(), "MyEbookLibraryTest-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(Folder)
-        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "library.sql"), Path.Combine(Folder, "library.sql"))
+        File.Copy(Path.Combine(Path.GetDirectoryName(GetType(TestLibrary).Assembly.Location), "library.sql"), Path.Combine(Folder, "library.sql"))
         DataAccess.[Shared].MyConnection.Close()
         DataAccess.[Shared].MyConnection = New OleDbConnection(String.Format("Provider=Microsoft.Jet.OLEDB.4.0; Data Source={0}\library.dat;Jet OLEDB:Database Password=DATABASE_PASSWORD;", Folder))
         DataAccess.[Shared].MyConnection.Open()
