@@ -68,6 +68,7 @@ Public Class Preferences
         'Set internet preferences
         Me.UseProxy_Checkbox.Checked = Business.Configuration.UseProxy
         Me.UseIEProxySettings_Radio.Checked = Business.Configuration.UseIEProxySettings
+        Me.UseCustomProxySettings_Radio.Checked = Not Business.Configuration.UseIEProxySettings
         Me.Address_Textbox.Text = Business.Configuration.ProxyAddress
         Me.Port_Textbox.Text = CStr(Business.Configuration.ProxyPort)
         Me.AccessKey_Textbox.Text = Business.Configuration.AccessKey

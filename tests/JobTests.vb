@@ -155,7 +155,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub ProxyAndAccessKeyAreValidatedAndALocationGoesOnlyWhenConfirmed()
+    Public Sub ProxyAndAccessKeyAreValidatedTheCustomProxyShowsAgainAndALocationGoesOnlyWhenConfirmed()
         NewLibrary()
         Configuration.EbookLocations = New String() {"/books/a", "/books/b"}
         Dim Refused As New ArrayList
@@ -194,12 +194,17 @@ Public Class JobTests
                                          Options.Close()
                                      End Sub)
             MainForm.Preferences_MenuItem.PerformClick()
+            WhenShown("Preferences", Sub(Dialog As Form)
+                                         Refused.Add(DirectCast(Dialog, Preferences).UseCustomProxySettings_Radio.Checked)
+                                         Dialog.Close()
+                                     End Sub)
+            MainForm.Preferences_MenuItem.PerformClick()
         End Using
         Configuration.UseProxy = False
         Configuration.EbookLocations = Nothing
         Configuration.Load()
         Try
-            Assert.Equal(New Object() {2, True, True, True}, Refused.ToArray())
+            Assert.Equal(New Object() {2, True, True, True, True}, Refused.ToArray())
             Assert.False(SavedWithBadProxy)
             Assert.True(Configuration.UseProxy)
             Assert.Equal("127.0.0.1", Configuration.ProxyAddress)

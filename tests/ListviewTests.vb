@@ -29,7 +29,7 @@ Public Class ListviewTests
     End Sub
 
     <Fact>
-    Public Sub AHeaderClickSortsByThatColumnAndASecondReversesIt()
+    Public Sub AHeaderClickSortsByThatColumnASecondReversesItAndAFixedHeaderTakesNone()
         Dim Folder As String = NewLibrary()
         AddBook(NewEbook(Folder, "1.pdf"), "Beta", "0306406152")
         AddBook(NewEbook(Folder, "2.pdf"), "Alpha", "9780306406157")
@@ -43,6 +43,10 @@ Public Class ListviewTests
             Assert.Equal("9780306406157", MainForm.Library_Listview.Items(0).SubItems(1).Text)
             Assert.Equal(SortOrder.Descending, Configuration.ColumnSortOrder)
             Assert.EndsWith("▼", MainForm.Library_Listview.Columns(1).Text)
+            ' Newest lists in its own order under a header that takes no clicks.
+            MainForm.TreeviewCover1.SelectNode(eNodeSelection.Newest)
+            ClickHeader(MainForm, 2)
+            Assert.Equal(CByte(1), Configuration.ColumnSort)
         End Using
         Configuration.ColumnSort = 2
         Configuration.ColumnSortOrder = SortOrder.Ascending

@@ -50,7 +50,7 @@ Public Class UpdateTests
     End Sub
 
     <Fact>
-    Public Sub AnUpdateAddsTheTickedTypesTakesTheIsbnFromTheNameAndDropsMissingFiles()
+    Public Sub AnUpdateAddsTheTickedTypesTakesTheIsbnFromTheNameAndDropsMissingFilesWithTheirLinks()
         Dim Folder As String = NewLibrary()
         Dim Books As String = Directory.CreateDirectory(Path.Combine(Folder, "books")).FullName
         NewEbook(Books, "a.pdf")
@@ -64,10 +64,17 @@ Public Class UpdateTests
             Assert.Equal(New String() {"a.pdf", "Some Title 0306406152.pdf"}, ListedFiles(MainForm))
             Assert.Equal("0306406152", Book.Fetch(Path.Combine(Books, "sub", "Some Title 0306406152.pdf")).ISBN)
 
-            File.Delete(Path.Combine(Books, "a.pdf"))
+            Dim Gone As Book = Book.Fetch(Path.Combine(Books, "a.pdf"))
+            Call New Author() With {.Name = "Ann", .BookId = Gone.PKBookId}.Save()
+            Dim Shelf As New Business.Collection()
+            Shelf.Name = "Shelf"
+            Call New CollectionBook() With {.CollectionId = Shelf.Save(), .BookId = Gone.PKBookId}.Save()
+            File.Delete(Gone.Filename)
             UpdateLibrary(MainForm, False, "PDF", "TXT", "LRF")
             Assert.Equal(New String() {"c.txt", "d.lrf", "Some Title 0306406152.pdf"}, ListedFiles(MainForm))
             Assert.StartsWith("3 Books in Library", MainForm.TopBar1.Text)
+            Assert.Null(Author.Fetch("Ann", Gone.PKBookId))
+            Assert.Equal(0, Business.Collection.FetchAll()(0).Items)
         End Using
         Configuration.EbookLocations = Nothing
     End Sub

@@ -327,7 +327,9 @@ Namespace Business
                         If Not System.IO.File.Exists(Book.Filename) Then
 
                             ' Delete it
+                            Book.DeleteAuthors()
                             Book.Delete()
+                            CollectionBook.Delete(Book.PKBookId)
                             BooksDeleted += 1
                             RaiseEvent BookMovedOrDeleted(Book.Filename, BooksDeleted)
 

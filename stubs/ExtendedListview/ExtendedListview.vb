@@ -159,6 +159,14 @@ Public Class ExtendedListview
         MyBase.EndUpdate()
     End Sub
 
+    ''' <summary>
+    ''' A header the user cannot click raises no ColumnClick, as on Windows; Mono's ListView raises it
+    ''' whatever the HeaderStyle.
+    ''' </summary>
+    Protected Overrides Sub OnColumnClick(ByVal e As ColumnClickEventArgs)
+        If HeaderStyle <> ColumnHeaderStyle.Nonclickable Then MyBase.OnColumnClick(e)
+    End Sub
+
     Protected Overrides Sub OnGotFocus(ByVal e As EventArgs)
         HideSelection = False
         MyBase.OnGotFocus(e)
