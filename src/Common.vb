@@ -150,6 +150,8 @@ Module Common
             ' resumed once it closes.
             MainFormHandle.Library_Listview.BeginUpdate()
             Removing.ShowDialog(MainFormHandle)
+            Removing.Dispose()
+            RemoveFromLib.Dispose()
             MainFormHandle.Library_Listview.EndUpdate()
             If Not MainFormHandle.Library_Listview.FocusedItem Is Nothing Then
                 MainFormHandle.Library_Listview.FocusedItem.Selected = True
@@ -161,6 +163,7 @@ Module Common
             MainFormHandle.RefreshTopBar()
             Return True
         End If
+        RemoveFromLib.Dispose()
 
     End Function
 

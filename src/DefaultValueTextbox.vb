@@ -64,9 +64,11 @@ Public Class DefaultValueTextbox
         ByVal e As System.EventArgs) _
         Handles Me.GotFocus
 
-        ' Clears the placeholder so typing does not append to it.
+        ' Clears the placeholder so typing does not append to it. What the box holds from here on
+        ' is the user's.
         If pDefaultShown Then
             MyBase.Text = String.Empty
+            pDefaultShown = False
         End If
     End Sub
 

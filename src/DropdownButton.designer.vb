@@ -7,6 +7,8 @@
             If Not (components Is Nothing) Then
                 components.Dispose()
             End If
+            If UnselectedBitmap IsNot Nothing Then UnselectedBitmap.Dispose()
+            If HoverBitmap IsNot Nothing Then HoverBitmap.Dispose()
         End If
         MyBase.Dispose(disposing)
     End Sub

@@ -21,12 +21,17 @@ Public Class DropdownButton
 
     Private Sub DropdownButton_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Resource names are the root namespace plus the file name. A missing resource returns no
-        ' stream, and the Bitmap constructor then fails.
+        ' stream, and the Bitmap constructor then fails. A bitmap needs its stream for its whole
+        ' life, so each is copied into one of its own before the stream closes.
         Dim s As Stream = Assembly.GetExecutingAssembly.GetManifestResourceStream("MyEbookLibrary.dropdown_unselected.jpg")
-        UnselectedBitmap = New Bitmap(s)
+        Using tBitmap As New Bitmap(s)
+            UnselectedBitmap = New Bitmap(tBitmap)
+        End Using
         s.Close()
         s = Assembly.GetExecutingAssembly.GetManifestResourceStream("MyEbookLibrary.dropdown_hover.jpg")
-        HoverBitmap = New Bitmap(s)
+        Using tBitmap As New Bitmap(s)
+            HoverBitmap = New Bitmap(tBitmap)
+        End Using
         s.Close()
         Me.Width = 34
         Me.Height = 26

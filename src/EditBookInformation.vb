@@ -339,7 +339,10 @@ Public Class EditBookInformation
 
                 ' Unreadable or unsupported files throw here. The thumbnail is only updated after
                 ' a successful load, so the old art stays.
-                ResizeAndStoreBitmap(Image.FromFile(BrowseImage_Dialog.FileName))
+                Dim tPicture As Bitmap = Image.FromFile(BrowseImage_Dialog.FileName)
+                ResizeAndStoreBitmap(tPicture)
+                ' A resized copy leaves the file's own image unused, and it holds the file open.
+                If pCoverArt IsNot tPicture Then tPicture.Dispose()
                 DisplayThumbnail(pCoverArt)
 
             Catch ex As Exception
@@ -393,8 +396,9 @@ Public Class EditBookInformation
         ' Add a NEW author to the Authors listbox if the author text is not empty
 
         If Author_Textbox.Text.Trim <> String.Empty Then
-            ' No duplicate check here. Names are compared ignoring case only when saving.
-            Authors_Listbox.Items.Add(Author_Textbox.Text)
+            ' A name already listed, in any letter case, is not added again: each entry is saved as
+            ' an author of this book, keyed by name and book.
+            If Authors_Listbox.FindStringExact(Author_Textbox.Text) = ListBox.NoMatches Then Authors_Listbox.Items.Add(Author_Textbox.Text)
             Authors_Listbox.SelectedItem = Nothing
             Author_Textbox.Text = String.Empty
         Else
@@ -496,7 +500,7 @@ Public Class EditBookInformation
             Authors_Listbox.Items.Clear()
             If Not frmGetBookDetails.BookDetails.Authors Is Nothing Then
                 For Each Author As String In frmGetBookDetails.BookDetails.Authors
-                    Authors_Listbox.Items.Add(Author)
+                    If Authors_Listbox.FindStringExact(Author) = ListBox.NoMatches Then Authors_Listbox.Items.Add(Author)
                 Next
             End If
 
@@ -506,6 +510,7 @@ Public Class EditBookInformation
                 DisplayThumbnail(pCoverArt)
             End If
         End If
+        frmGetBookDetails.Dispose()
     End Sub
 
 #End Region
@@ -653,6 +658,9 @@ Public Class EditBookInformation
                         Dim iArr(0) As Integer
                         iArr(0) = ObjectDuplicate.PKBookId
                         If RemoveBooks(iArr, Me) = True Then
+                            ' Rows below the removed one move up, so the index follows the
+                            ' current book's selected row.
+                            pListviewIndex = MainFormHandle.Library_Listview.SelectedIndices(0)
 
                             ' Store values from controls to object
                             SaveObjectChangesToDatasource()

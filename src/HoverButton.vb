@@ -34,7 +34,9 @@ Imports System.Drawing
         ByVal e As System.EventArgs) _
         Handles Me.MouseLeave
 
-        If Me.Enabled Then
+        ' Nothing is saved when the button was enabled again while hovered, and the picture it
+        ' shows is then already the normal one.
+        If Me.Enabled AndAlso pNormalBitmap IsNot Nothing Then
             Me.Image = pNormalBitmap
             pNormalBitmap = Nothing
         End If
@@ -47,7 +49,8 @@ Imports System.Drawing
         Handles Me.EnabledChanged
 
         If Not Me.Enabled Then
-            pNormalBitmap = CType(Me.Image, Bitmap)
+            ' While hovered the normal picture is already saved and the hover one is showing.
+            If pNormalBitmap Is Nothing Then pNormalBitmap = CType(Me.Image, Bitmap)
             Me.Image = pDisabledBitmap
             Me.Cursor = Cursors.Default
         Else

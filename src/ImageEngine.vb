@@ -17,7 +17,8 @@ Public Class ImageEngine
             If Picture.Width > Picture.Height Then
                 ' landscape picture
 
-                If ContainerWidth <= ContainerHeight Then
+                ' The width limits it when the height that fits that width also fits the container.
+                If (ContainerWidth - 10) / ProportionFactor <= ContainerHeight - 10 Then
                     ' -10 to leave some space
                     NewWidth = ContainerWidth - 10
                     ' For example 300x200 in a 150x200 container gives 140 wide and 93 high, since
@@ -31,9 +32,15 @@ Public Class ImageEngine
             ElseIf Picture.Width < Picture.Height Then
                 ' portrait picture
 
-                NewHeight = ContainerHeight - 10
-                ' For example 200x300 in a container 160 high gives 150 high and 100 wide.
-                NewWidth = NewHeight / ProportionFactor
+                If (ContainerHeight - 10) / ProportionFactor <= ContainerWidth - 10 Then
+                    NewHeight = ContainerHeight - 10
+                    ' For example 200x300 in a container 160 high gives 150 high and 100 wide.
+                    NewWidth = NewHeight / ProportionFactor
+                Else
+                    ' The width limits a picture in a narrower container.
+                    NewWidth = ContainerWidth - 10
+                    NewHeight = NewWidth * ProportionFactor
+                End If
 
             Else
                 ' square picture

@@ -43,17 +43,19 @@ Public Class LoadingLibrary
         Common.ObjectCache.Authors.Clear()
         ArrayBook = Business.Book.FetchActive
         If Not ArrayBook Is Nothing AndAlso ArrayBook.Length > 0 Then Common.ObjectCache.Books.AddRange(ArrayBook)
-        Me.Invoke(UpdateProgressDelegate, New Object() {50})
+        ' A window closed before loading finished has no handle left to invoke on, and loading
+        ' goes on without it.
+        If Me.IsHandleCreated Then Me.Invoke(UpdateProgressDelegate, New Object() {50})
         ' //Release memory
         ArrayBook = Nothing
         ArrayAuthor = Business.Author.FetchAll
         If Not ArrayAuthor Is Nothing AndAlso ArrayAuthor.Length > 0 Then Common.ObjectCache.Authors.AddRange(ArrayAuthor)
         ' //Release memory
         ArrayAuthor = Nothing
-        Me.Invoke(UpdateProgressDelegate, New Object() {100})
+        If Me.IsHandleCreated Then Me.Invoke(UpdateProgressDelegate, New Object() {100})
 
         ' //Close form
-        Me.Invoke(CloseFormDelegate)
+        If Me.IsHandleCreated Then Me.Invoke(CloseFormDelegate)
     End Sub
     Friend Overridable Sub UpdateProgress(ByVal Value As Integer)
         ' The bar keeps its default Maximum of 100, so larger values are dropped rather than

@@ -125,6 +125,7 @@ Public Class Main
         LvObject.Tag = BookObject.PKBookId
 
         LvObject = Nothing
+        ItalicFont.Dispose()
 
     End Sub
 

@@ -143,8 +143,8 @@ Public Class Preferences
     Private Sub Port_Textbox_Validating(ByVal sender As Object, ByVal e As CancelEventArgs) Handles Port_Textbox.Validating
 
         'Validate proxy port
-        If Me.UseCustomProxySettings_Radio.Checked And Not (IsNumeric(Me.Port_Textbox.Text) AndAlso CLng(Me.Port_Textbox.Text) >= 0 AndAlso CLng(Me.Port_Textbox.Text) <= 65565) Then
-            Me.ErrorProvider1.SetError(Me.Port_Label, "Port number is invalid. Enter a number between 0 and 65565.")
+        If Me.UseCustomProxySettings_Radio.Checked And Not (IsNumeric(Me.Port_Textbox.Text) AndAlso CLng(Me.Port_Textbox.Text) >= 0 AndAlso CLng(Me.Port_Textbox.Text) <= 65535) Then
+            Me.ErrorProvider1.SetError(Me.Port_Label, "Port number is invalid. Enter a number between 0 and 65535.")
             e.Cancel = True
         End If
 

@@ -16,7 +16,11 @@ Public Class ThumbnailControl
 
     Private Function LoadBitmap() As Bitmap
         Dim s As Stream = Assembly.GetExecutingAssembly.GetManifestResourceStream("MyEbookLibrary.NoCoverArt.png")
-        Dim bmp As New Bitmap(s)
+        ' A bitmap needs its stream for its whole life, so it is copied before the stream closes.
+        Dim bmp As Bitmap
+        Using tBitmap As New Bitmap(s)
+            bmp = New Bitmap(tBitmap)
+        End Using
         s.Close()
         Return bmp
     End Function

@@ -29,7 +29,10 @@ Public Class TopBar
 
     Private Sub StatusBar_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim s As Stream = Assembly.GetExecutingAssembly.GetManifestResourceStream("MyEbookLibrary.thin_bg.jpg")
-        Background_Image = New Bitmap(s)
+        ' A bitmap needs its stream for its whole life, so it is copied before the stream closes.
+        Using tBitmap As New Bitmap(s)
+            Background_Image = New Bitmap(tBitmap)
+        End Using
         s.Close()
     End Sub
 

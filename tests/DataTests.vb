@@ -6,7 +6,7 @@ Imports System.Data.OleDb
 Public Class DataTests
 
     <Fact>
-    Public Sub ABookWithEmptyFieldsAndABookWithACoverReadBackTheSame()
+    Public Sub ABookReadsBackTheSameAnUpdateKeepsItsIdAndA979IsbnMatchesNoIsbn10()
         Dim Folder As String = NewLibrary()
         Dim Plain As Book = AddBook(NewEbook(Folder, "plain.pdf"))
         Assert.Equal(String.Empty, Plain.ISBN)
@@ -26,6 +26,10 @@ Public Class DataTests
         Assert.Equal(New Size(20, 30), Stored.CoverArt.Size)
         Assert.Equal(Color.Red.ToArgb(), Stored.CoverArt.GetPixel(3, 4).ToArgb())
         Assert.Equal(CShort(1999), Stored.Year)
+
+        AddBook(NewEbook(Folder, "other.pdf"), "", "1000000001")
+        Assert.Equal(Stored.PKBookId, Stored.Save())
+        Assert.Null(Book.FetchByISBN("9791000000008"))
     End Sub
 
     <Fact>
@@ -70,6 +74,9 @@ Public Class DataTests
         Dim Empty As New Business.Collection()
         Empty.Name = "Empty"
         Empty.Save()
+        Dim Renamed As New Business.Collection(FilledId)
+        Renamed.Name = "Filled"
+        Assert.Equal(FilledId, Renamed.Save())
         Dim Member As Book = AddBook(NewEbook(Folder, "a.pdf"))
         Call New CollectionBook() With {.CollectionId = FilledId, .BookId = Member.PKBookId}.Save()
         Dim Duplicate As OleDbException = Assert.Throws(Of OleDbException)(Sub() Call New CollectionBook() With {.CollectionId = FilledId, .BookId = Member.PKBookId}.Save())

@@ -76,15 +76,43 @@ Public Class EditTests
     End Sub
 
     <Fact>
+    Public Sub AnAuthorAddedTwiceIsSavedOnceAndATitleTypedInTheFocusedBoxIsKept()
+        Dim Folder As String = NewLibrary()
+        Dim Edited As Book = AddBook(NewEbook(Folder, "a.pdf"))
+        Using MainForm As Main = OpenMain()
+            MainForm.Library_Listview.Items(0).Selected = True
+            WhenShown("EditBookInformation", Sub(Dialog As Form)
+                                                 Dim Editor As EditBookInformation = DirectCast(Dialog, EditBookInformation)
+                                                 For Each Name As String In {"Ann Lee", "ann lee"}
+                                                     Editor.Author_Textbox.Text = Name
+                                                     Editor.AddAuthor_Button.PerformClick()
+                                                 Next
+                                                 Editor.Title_DefaultValueTextbox.Focus()
+                                                 Editor.Title_DefaultValueTextbox.SelectedText = "Typed Title"
+                                                 Editor.Save_Button.PerformClick()
+                                             End Sub)
+            MainForm.EditBookInformation_MenuItem.PerformClick()
+            Assert.Equal(New String() {"Ann Lee"}, Author.FetchDistinctAuthorNames())
+            Assert.Equal("Typed Title", Book.Fetch(Edited.PKBookId).Title)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub TheIsbnToolOpenedBySearchAmazonSendsAValidIsbnToTheEditDialog()
         Dim Folder As String = NewLibrary()
         AddBook(NewEbook(Folder, "a.pdf"), "Sea Fish")
         Using MainForm As Main = OpenMain()
             MainForm.Library_Listview.Items(0).Selected = True
             Dim Received As String = Nothing, OkayBefore As Boolean
-            Dim ToolOpen As Boolean
+            Dim ToolOpen As Boolean, ImageKept As Boolean
             WhenShown("EditBookInformation", Sub(Dialog As Form)
                                                  Dim Editor As EditBookInformation = DirectCast(Dialog, EditBookInformation)
+                                                 Dim Normal As Image = Editor.SearchAmazon_HoverButton.Image
+                                                 RaiseOn(Editor.SearchAmazon_HoverButton, "OnMouseEnter", EventArgs.Empty)
+                                                 Editor.SearchAmazon_HoverButton.Enabled = False
+                                                 Editor.SearchAmazon_HoverButton.Enabled = True
+                                                 RaiseOn(Editor.SearchAmazon_HoverButton, "OnMouseLeave", EventArgs.Empty)
+                                                 ImageKept = Editor.SearchAmazon_HoverButton.Image Is Normal
                                                  RaiseOn(Editor.SearchAmazon_HoverButton, "OnClick", EventArgs.Empty)
                                                  Dim Tool As ISBNTool = DirectCast(FindForm("ISBNTool"), ISBNTool)
                                                  Tool.ISBN_ISBNTextBox.Text = "030640615"
@@ -99,6 +127,7 @@ Public Class EditTests
             Assert.False(OkayBefore)
             Assert.Equal("0306406152", Received)
             Assert.False(ToolOpen)
+            Assert.True(ImageKept)
         End Using
     End Sub
 

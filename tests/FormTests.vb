@@ -40,11 +40,16 @@ Public Class FormTests
     End Sub
 
     <Fact>
-    Public Sub ThumbnailWithoutAPictureShowsTheNoCoverPlaceholder()
+    Public Sub ThumbnailsFitTheControlAndWithoutAPictureShowTheNoCoverPlaceholder()
         Dim Thumbnail As New ThumbnailControl()
         Thumbnail.Size = New Size(152, 144)
         Thumbnail.DisplayThumbnail(Nothing)
         Assert.NotNull(Thumbnail.Image)
+        Thumbnail.DisplayThumbnail(New Bitmap(300, 100))
+        Assert.Equal(New Size(142, 47), Thumbnail.Image.Size)
+        Thumbnail.Size = New Size(60, 144)
+        Thumbnail.DisplayThumbnail(New Bitmap(100, 200))
+        Assert.Equal(New Size(50, 100), Thumbnail.Image.Size)
     End Sub
 
 End Class

@@ -24,6 +24,16 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub LoadingGoesOnWhenItsWindowHasNoHandleLeftAsAfterTheUserClosesIt()
+        Dim Folder As String = NewLibrary()
+        Call New Author() With {.Name = "Ann", .BookId = AddBook(NewEbook(Folder, "a.pdf")).PKBookId}.Save()
+        Common.ObjectCache = New Cache()
+        GetType(LoadingLibrary).GetMethod("LoadLibrary", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(New LoadingLibrary(), Nothing)
+        Assert.Equal(1, Common.ObjectCache.Books.Count)
+        Assert.Equal(1, Common.ObjectCache.Authors.Count)
+    End Sub
+
+    <Fact>
     Public Sub WithTheSplashOffLoadingLibraryFillsTheCacheBeforeAllBooksShows()
         Dim Folder As String = NewLibrary()
         AddBook(NewEbook(Folder, "a.pdf"), "Garden Birds")

@@ -152,7 +152,9 @@ Namespace Business
             If Key Is Nothing Then
                 'Does the registry directory exist?
                 'If not then create it for storing configuration information
-                Key = Registry.CurrentUser.OpenSubKey("SOFTWARE", True).CreateSubKey("MyEbookLibrary")
+                Dim Software As RegistryKey = Registry.CurrentUser.OpenSubKey("SOFTWARE", True)
+                Key = Software.CreateSubKey("MyEbookLibrary")
+                Software.Close()
             End If
 
             If EbookLocations IsNot Nothing Then

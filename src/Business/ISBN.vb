@@ -267,7 +267,7 @@ Namespace Business
         End Function
 
         ''' <summary>
-        ''' Converts the specified ISBN from ISBN10 to ISBN13 or ISBN13 to ISBN10
+        ''' Converts the specified ISBN from ISBN10 to ISBN13 or a 978 ISBN13 to ISBN10
         ''' </summary>
         ''' <param name="ISBN">ISBN to convert, either 10 or 13</param>
         ''' <returns>ISBN converted</returns>
@@ -281,7 +281,8 @@ Namespace Business
                     Case 10
                         ISBN = ConvertISBN10ToISBN13(ISBN)
                     Case 13
-                        ISBN = ConvertISBN13ToISBN10(ISBN)
+                        ' Only the 978 prefix has ISBN-10 equivalents. A 979 ISBN is returned as is.
+                        If Left(ISBN, 3) = "978" Then ISBN = ConvertISBN13ToISBN10(ISBN)
                 End Select
 
                 ' When CheckISBN returns False the function ends without Return and yields

@@ -226,6 +226,9 @@ Public Class Book
             End If
 
             tCmd.ExecuteNonQuery()
+            tCmd.Dispose()
+            ' An update returns the id of the book it rewrote.
+            If BookInstance.PKBookId <> 0 Then Return BookInstance.PKBookId
 
             ' After an insert, @@IDENTITY on this connection gives the new BookId. If it is
             ' DBNull, the function returns 0.
@@ -252,7 +255,11 @@ Public Class Book
 
         If tBytes IsNot Nothing Then
             tStream = New MemoryStream(tBytes)
-            tReturnValue = DirectCast(Image.FromStream(tStream), Bitmap)
+            ' A bitmap read from a stream needs that stream for its whole life, so the cover is
+            ' copied into one of its own before the stream closes.
+            Using tImage As Image = Image.FromStream(tStream)
+                tReturnValue = New Bitmap(tImage)
+            End Using
             tStream.Close()
         End If
 

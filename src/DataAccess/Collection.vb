@@ -75,6 +75,8 @@ Namespace DataAccess
                     Command.Parameters.Add("@CollectionId", OleDbType.Integer).Value = CollectionInstance.PKCollectionId
                 End If
                 Command.ExecuteNonQuery()
+                ' An update returns the id of the collection it renamed.
+                If CollectionInstance.PKCollectionId <> Nothing Then Return CollectionInstance.PKCollectionId
                 ' @@IDENTITY is tracked per connection, so it must run on the same connection as
                 ' the insert.
                 Using IdentityCommand As New OleDbCommand("SELECT @@IDENTITY", [Shared].MyConnection)
