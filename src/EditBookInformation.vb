@@ -1,4 +1,3 @@
-Imports MyEbookLibrary.Data
 Imports MyEbookLibrary.Business
 
 Public Class EditBookInformation
@@ -520,8 +519,6 @@ Public Class EditBookInformation
     ''' kills that process. Exceptions are swallowed, and if Start fails the tool is not opened.
     ''' </summary>
     Private Sub CaptureISBN_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CaptureISBN_Button.Click
-        ' Set Error Checking flag to true
-        Dim blnNoErrorsPresent As Boolean = True
         Try
             ' Close the ISBN form if it is already open
             If Not _ISBNTool Is Nothing Then
@@ -637,7 +634,6 @@ Public Class EditBookInformation
                     .ChangedYear_Textbox.Text = IIf(Year_DateTimePicker.Checked = True, Year_DateTimePicker.Value.Year, "N/A")
                     .ChangedSize_Textbox.Text = String.Format("{0}kb", pCurrentBook.Size)
                     .ChangedTitle_Textbox.Text = Title_DefaultValueTextbox.Text
-                    .OpenChangedBook_Button.Tag = pCurrentBook.Filename
                     .OpenChangedBook_Button.Tag = pCurrentBook.Filename
                 End With
 

@@ -57,7 +57,7 @@ Public Class ImageEngine
         End If
 
         ' return the ultimate bitmap
-        If Not NewBitmap Is Nothing Then Return NewBitmap
+        Return NewBitmap
 
     End Function
 

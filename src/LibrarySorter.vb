@@ -75,8 +75,8 @@ Public Class LibrarySorter
                 End Select
             End If
         End If
-        ' Nothing converts to 0 here, so any unmatched case counts as equal.
-        Return Nothing
+        ' Any unmatched case counts as equal.
+        Return 0
     End Function
 End Class
 #End Region

@@ -21,19 +21,16 @@ Public Class Main
 
         'Refresh book count label, populate the treeview with custom db collections,
         ' then show the splash or loading form
-        Dim UseSplash As Boolean = True
-
         RefreshTopBar()
         TreeviewCover1.PopulateCollections()
         TreeviewCover1.MyCollectionsNode.Expand()
 
         Dim Frm As Form
-        ' DisplaySplash True matches the UseSplash case and shows Splash; False shows
-        ' LoadingLibrary.
+        ' DisplaySplash True shows Splash; False shows LoadingLibrary.
         Select Case Business.Configuration.DisplaySplash
             Case False
                 Frm = New LoadingLibrary
-            Case UseSplash
+            Case True
                 Frm = New Splash
         End Select
         CType(Frm, LoadingLibrary).UseFading = False
@@ -68,29 +65,27 @@ Public Class Main
 
         'Based on the fields present in the listviewitem and subitems,
         'populate from the given book object
-        Dim ItalicFont As New Font(Library_Listview.Font, FontStyle.Italic)
-        Dim LvObject As ListViewItem = ListviewObject
 
         'Remove subitems to re-populate
-        LvObject.SubItems.Clear()
+        ListviewObject.SubItems.Clear()
         ' Without this the item's own style overrides each subitem, and the gray ForeColor set on
         ' blank fields below would not show.
-        LvObject.UseItemStyleForSubItems = False
+        ListviewObject.UseItemStyleForSubItems = False
 
         ' Index into ImageList1, the BookDetails image list, where 0 means a cover exists and 1
         ' means none. The Children view reuses ImageIndex with TreeviewCover1.ImageList1, where
         ' the numbers mean something else.
-        LvObject.ImageIndex = IIf(BookObject.CoverArt Is Nothing, 1, 0)
-        LvObject.SubItems.Add(IIf(BookObject.ISBN = String.Empty, Common.BlankField, BookObject.ISBN))
+        ListviewObject.ImageIndex = IIf(BookObject.CoverArt Is Nothing, 1, 0)
+        ListviewObject.SubItems.Add(IIf(BookObject.ISBN = String.Empty, Common.BlankField, BookObject.ISBN))
         If BookObject.ISBN = String.Empty Then
-            LvObject.SubItems(1).ForeColor = Color.Gray
+            ListviewObject.SubItems(1).ForeColor = Color.Gray
         End If
 
         If Not BookObject.Title = String.Empty Then
-            LvObject.SubItems.Add(BookObject.Title)
+            ListviewObject.SubItems.Add(BookObject.Title)
         Else
-            LvObject.SubItems.Add(LibraryEngine.ExtractFileName(BookObject.Filename))
-            LvObject.SubItems(2).ForeColor = Color.Gray
+            ListviewObject.SubItems.Add(LibraryEngine.ExtractFileName(BookObject.Filename))
+            ListviewObject.SubItems(2).ForeColor = Color.Gray
         End If
 
         'Add authors
@@ -109,34 +104,28 @@ Public Class Main
             Subitem.Text = BlankField()
             Subitem.ForeColor = Color.Gray
         End If
-        LvObject.SubItems.Add(Subitem)
+        ListviewObject.SubItems.Add(Subitem)
 
-        LvObject.SubItems.Add(IIf(BookObject.Year = 0, BlankField, BookObject.Year))
-        If BookObject.Year = 0 Then LvObject.SubItems(4).ForeColor = Color.Gray
+        ListviewObject.SubItems.Add(IIf(BookObject.Year = 0, BlankField, BookObject.Year))
+        If BookObject.Year = 0 Then ListviewObject.SubItems(4).ForeColor = Color.Gray
 
-        LvObject.SubItems.Add(IIf(BookObject.Publisher = String.Empty, Common.BlankField, BookObject.Publisher))
-        If BookObject.Publisher = String.Empty Then LvObject.SubItems(5).ForeColor = Color.Gray
+        ListviewObject.SubItems.Add(IIf(BookObject.Publisher = String.Empty, Common.BlankField, BookObject.Publisher))
+        If BookObject.Publisher = String.Empty Then ListviewObject.SubItems(5).ForeColor = Color.Gray
 
-        LvObject.SubItems.Add(LibraryEngine.FindFileType(BookObject.Filename).ToString)
-        LvObject.SubItems.Add(BookObject.Filename)
+        ListviewObject.SubItems.Add(LibraryEngine.FindFileType(BookObject.Filename).ToString)
+        ListviewObject.SubItems.Add(BookObject.Filename)
 
         ' The book id stored here is what the remove, add-to-collection, selection and delete
         ' handlers read back with CInt(Tag).
-        LvObject.Tag = BookObject.PKBookId
-
-        LvObject = Nothing
-        ItalicFont.Dispose()
+        ListviewObject.Tag = BookObject.PKBookId
 
     End Sub
 
     Public Sub RemoveBookFromListview(ByVal BookId As Integer)
 
         'Find and remove specified book from listview
-        Dim HitIndex As Integer
-
         For Each item As ListViewItem In Common.MainFormHandle.Library_Listview.Items
             If CInt(item.Tag) = BookId Then
-                HitIndex = item.Index
                 ' Exit straight after Remove, so enumeration never continues over the changed
                 ' collection and only the first matching item is removed.
                 item.Remove()

@@ -160,7 +160,7 @@ Partial Public Class TreeviewCover
 
         If Not Collections Is Nothing Then
             For Each Collection As Collection In Collections
-                Node = New TreeNode(String.Format("{0}", Collection.Name))
+                Node = New TreeNode(Collection.Name)
                 Node.Tag = Collection.PKCollectionId
                 Node.ImageIndex = ImageIndexes.CollectionsLeaf
                 Node.SelectedImageIndex = ImageIndexes.CollectionsLeaf

@@ -46,15 +46,12 @@ Namespace Business
             If Index <> -1 Then
                 Return DirectCast(Books(Index), Book)
             Else
-                Dim Book As Book
-                Return Book
+                Return Nothing
             End If
         End Function
 
         Public Function FindBookByAuthor(ByVal Author As Author) As Book
-            Dim Book As Book = FindBook(Author.PKBookId)
-
-            Return Book
+            Return FindBook(Author.PKBookId)
         End Function
 
         ''' <summary>
@@ -82,8 +79,7 @@ Namespace Business
             If Index <> -1 Then
                 Return DirectCast(Authors(Index), Author)
             Else
-                Dim Author As Author
-                Return Author
+                Return Nothing
             End If
         End Function
 

@@ -69,16 +69,16 @@ Namespace Business
                 For Each Match In Matches
 
                     ' Validate the ISBN
-                    If Not Match.Groups("isbn") Is Nothing AndAlso Not DirectCast(Match.Groups("isbn"), Capture).Value Is Nothing Then
+                    If Not Match.Groups("isbn") Is Nothing AndAlso Not Match.Groups("isbn").Value Is Nothing Then
 
                         ' Extract the ISBN
-                        BadISBN = DirectCast(Match.Groups("isbn"), Capture).ToString.ToUpper
+                        BadISBN = Match.Groups("isbn").ToString.ToUpper
                         ' Separators are stripped so that only digits and X remain.
                         ISBN = String.Empty
                         ' All possible characters
                         For Each Chr In BadISBN
                             ' The text was uppercased above, so only a capital X needs testing.
-                            If Char.IsDigit(Chr) Or Chr = [Char].Parse("X") Then
+                            If Char.IsDigit(Chr) Or Chr = "X"c Then
                                 ISBN &= Chr
                             End If
                         Next
@@ -170,7 +170,7 @@ Namespace Business
             ' Both cases of x are accepted here. Any other character, including spaces and
             ' hyphens, throws instead of returning False.
             For Each Chr As Char In ISBN
-                If Not Char.IsDigit(Chr) And Not (Chr = [Char].Parse("x") Or Chr = [Char].Parse("X")) Then
+                If Not Char.IsDigit(Chr) And Not (Chr = "x"c Or Chr = "X"c) Then
                     Throw New Exception("ISBN parameter contains an invalid character.")
                 End If
             Next

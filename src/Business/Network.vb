@@ -24,8 +24,7 @@ Public Class Network
         If Configuration.UseProxy = True Then
             oNet.Proxy = GetProxyDetails()
         End If
-        Dim result As MyEbookLibrary.myebooklibrarywebservices.ISBNLookupResults = oNet.PerformLookup(ISBN, AccessKey)
-        Return result
+        Return oNet.PerformLookup(ISBN, AccessKey)
     End Function
 
     ''' <summary>
@@ -68,8 +67,7 @@ Public Class Network
             ' address and port are used.
             Return WebProxy.GetDefaultProxy
         Else
-            Dim myProxy As New WebProxy(Configuration.ProxyAddress, Configuration.ProxyPort)
-            Return myProxy
+            Return New WebProxy(Configuration.ProxyAddress, Configuration.ProxyPort)
         End If
     End Function
 #End Region

@@ -34,11 +34,7 @@ Namespace DataAccess
 					Command.Dispose()
 				End If
 			End Try
-			If au IsNot Nothing Then
-				Return au
-			Else
-				Return Nothing
-			End If
+			Return au
 		End Function
 		Public Shared Function SelectByBookId(ByVal BookId As Integer) As Business.Author()
 			Dim set1 As New ArrayList
@@ -160,7 +156,6 @@ Namespace DataAccess
 
 		Public Shared Function Save(ByVal AuthorInstance As Business.Author)
 			Dim Command As System.Data.OleDb.OleDbCommand
-			Dim objTemp As Object
 
 			Try
 				' OLE DB binds parameters by position, not by name, so they must be added in the
@@ -189,7 +184,7 @@ Namespace DataAccess
 				End If
 			End Try
 
-			Return objTemp
+			Return Nothing
 		End Function
 
 	End Class

@@ -33,7 +33,7 @@ Public Class Book
         End Using
 
         ' Returns Nothing when no row matches.
-        If outBook IsNot Nothing Then Return outBook
+        Return outBook
 
     End Function
 
@@ -54,7 +54,7 @@ Public Class Book
         End Using
 
         ' Returns Nothing when no file name matches.
-        If outBook IsNot Nothing Then Return outBook
+        Return outBook
 
     End Function
 

@@ -25,7 +25,7 @@ Namespace DataAccess
             End Using
 
             ' Returns Nothing when no row matches the id.
-            If Item IsNot Nothing Then Return Item
+            Return Item
 
         End Function
 

@@ -24,7 +24,7 @@ Namespace DataAccess
             End Using
 
             ' Returns Nothing when the pair is not linked.
-            If Item IsNot Nothing Then Return Item
+            Return Item
 
         End Function
 
