@@ -77,7 +77,7 @@ Public Class EditBookInformation
 
     End Sub
 
-    Private Sub DefaultValueTextbox1_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Title_DefaultValueTextbox.TextChanged
+    Private Sub Title_DefaultValueTextbox_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Title_DefaultValueTextbox.TextChanged
         ' Trim keeps a title of spaces from enabling the search.
         SearchAmazon_HoverButton.Enabled = Title_DefaultValueTextbox.Text.Trim.Length > 0
     End Sub
@@ -651,9 +651,9 @@ Public Class EditBookInformation
                         ' the new ISBN is held by one book only. If RemoveBooks returns False,
                         ' control reaches End Function, which returns False (the Boolean default)
                         ' and keeps the dialog open.
-                        Dim iArr(0) As Integer
-                        iArr(0) = ObjectDuplicate.PKBookId
-                        If RemoveBooks(iArr, Me) = True Then
+                        Dim BookIds(0) As Integer
+                        BookIds(0) = ObjectDuplicate.PKBookId
+                        If RemoveBooks(BookIds, Me) = True Then
                             ' Rows below the removed one move up, so the index follows the
                             ' current book's selected row.
                             pListviewIndex = MainFormHandle.Library_Listview.SelectedIndices(0)
@@ -666,9 +666,9 @@ Public Class EditBookInformation
                     ' The current book is deleted without saving, and True lets the caller close
                     ' or move on. MoveNext then finds that the row at the index has changed.
                     Case eDuplicateResponse.RemoveChangedBook
-                        Dim iArr(0) As Integer
-                        iArr(0) = pCurrentBook.PKBookId
-                        If RemoveBooks(iArr, Me) = True Then
+                        Dim BookIds(0) As Integer
+                        BookIds(0) = pCurrentBook.PKBookId
+                        If RemoveBooks(BookIds, Me) = True Then
                             ' We wouldn't need to save the changed object to the datasource first
                             ' as it would be immediately deleted right after. So we just return True.
                             Return True

@@ -34,9 +34,9 @@ Public Class IsbnTextbox
     ''' no ISBN, nothing is pasted. Cut is dropped.
     ''' </summary>
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
-        Dim i As System.Windows.Forms.IDataObject = Nothing
+        Dim ClipboardData As System.Windows.Forms.IDataObject = Nothing
         Try
-            i = Clipboard.GetDataObject()
+            ClipboardData = Clipboard.GetDataObject()
         Catch ex As Exception
             'cancel paste if exception (i.e. cf empty)
         End Try
@@ -45,9 +45,9 @@ Public Class IsbnTextbox
         With m
             Select Case .Msg
                 Case WM_PASTE
-                    If Not i Is Nothing Then
-                        If i.GetDataPresent(DataFormats.Text, True) = True Then
-                            sPasted = CType(i.GetData(DataFormats.Text, True), String)
+                    If Not ClipboardData Is Nothing Then
+                        If ClipboardData.GetDataPresent(DataFormats.Text, True) = True Then
+                            sPasted = CType(ClipboardData.GetData(DataFormats.Text, True), String)
                             If pISBNChecker.Parse(sPasted) = True Then
                                 If pISBNChecker.ExtractedISBNs.Length >= 1 Then
                                     ' Selecting all first makes a paste replace the whole contents
@@ -82,7 +82,7 @@ Public Class IsbnTextbox
         WndProc(PasteMessage)
     End Sub
 
-    Private Sub PasteEventTextbox_KeyDown( _
+    Private Sub IsbnTextbox_KeyDown( _
         ByVal sender As Object, _
         ByVal e As System.Windows.Forms.KeyEventArgs) _
         Handles MyBase.KeyDown
@@ -97,7 +97,7 @@ Public Class IsbnTextbox
         End If
     End Sub
 
-    Private Sub PasteEventTextbox_KeyPress( _
+    Private Sub IsbnTextbox_KeyPress( _
         ByVal sender As Object, _
         ByVal e As System.Windows.Forms.KeyPressEventArgs) _
         Handles Me.KeyPress
@@ -115,7 +115,7 @@ Public Class IsbnTextbox
         End If
     End Sub
 
-    Private Sub PasteEventTextbox_TextChanged( _
+    Private Sub IsbnTextbox_TextChanged( _
         ByVal sender As Object, _
         ByVal e As System.EventArgs) _
         Handles Me.TextChanged

@@ -24,7 +24,7 @@ Public Class LoadingLibrary
     End Property
     Private pUseFading As Boolean
     Private MyThread As System.Threading.Thread
-    Private Sub LoadLibrary_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub LoadingLibrary_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Loading runs off the UI thread so the window can still paint; every control update goes
         ' back through Invoke.
         MyThread = New System.Threading.Thread(AddressOf LoadLibrary)
@@ -66,7 +66,7 @@ Public Class LoadingLibrary
     Private Sub CloseForm()
         Me.Close()
     End Sub
-    Private Sub LoadLibrary_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub LoadingLibrary_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         ' With fading on, the first Close is cancelled and starts the timer. The timer's own Close
         ' then passes because the timer is already enabled.
         If Not FadeOut_Timer.Enabled And UseFading Then

@@ -177,14 +177,14 @@ Public Class Preferences
         End If
 
         'Save ebook locations in configuration
-        Dim eL() As String
-        ' With an empty list, eL stays Nothing and the configuration receives Nothing, which the
+        Dim Locations() As String
+        ' With an empty list, Locations stays Nothing and the configuration receives Nothing, which the
         ' Load handler treats as having no locations.
         If EbookLocations_Listbox.Items.Count > 0 Then
-            ReDim eL(Me.EbookLocations_Listbox.Items.Count - 1)
-            Me.EbookLocations_Listbox.Items.CopyTo(eL, 0)
+            ReDim Locations(Me.EbookLocations_Listbox.Items.Count - 1)
+            Me.EbookLocations_Listbox.Items.CopyTo(Locations, 0)
         End If
-        Business.Configuration.EbookLocations = eL
+        Business.Configuration.EbookLocations = Locations
 
         'Save locale info in configuration
         If Me.UK_Radio.Checked Then Business.Configuration.Location = Business.Configuration.eLocation.UK

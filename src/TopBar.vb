@@ -27,7 +27,7 @@ Public Class TopBar
 
     Public Event Search(ByVal SearchText As String)
 
-    Private Sub StatusBar_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub TopBar_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim s As Stream = Assembly.GetExecutingAssembly.GetManifestResourceStream("MyEbookLibrary.thin_bg.jpg")
         ' A bitmap needs its stream for its whole life, so it is copied before the stream closes.
         Using tBitmap As New Bitmap(s)
@@ -39,7 +39,7 @@ Public Class TopBar
 #End Region
 
 #Region " Control Maintenance Logic "
-    Private Sub RopBar_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
+    Private Sub TopBar_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
         'reset the size to be safe:
         Me.Height = 37
         ' 242 is the search panel's width, so the panel's Left (Width - 242) never goes negative.
@@ -68,7 +68,7 @@ Public Class TopBar
     End Sub
 
     'Paint Event Handler
-    Private Sub StatusBar_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
+    Private Sub TopBar_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
         ' Centres the caption on y = 16. A 14 px font starts at y = 9.
         e.Graphics.DrawString( _
             pText, _

@@ -109,11 +109,11 @@ Public Class UpdateProgress
 
         ' pBooksToScan comes from BooksScanned, so that event must arrive before any LibraryCheck.
         ' Example: 200 books on disk, book 100 gives 50 + 50 / 200 * 100 = 75.
-        Dim pPercent As Integer
+        Dim Percent As Integer
         'this represents the move from 50% to 100%, so is "scaled to between 50% and 100%"
-        pPercent = CInt(50 + (50 / pBooksToScan * Number))
+        Percent = CInt(50 + (50 / pBooksToScan * Number))
 
-        Invoke(UpdateProgressBarValueOnUIThread, pPercent)
+        Invoke(UpdateProgressBarValueOnUIThread, Percent)
     End Sub
 
     Private Sub _LibraryEngine_BookAdded(ByVal Filename As String, ByVal Total As Integer) Handles _LibraryEngine.BookAdded

@@ -87,15 +87,15 @@ Namespace Business
         ''' Returns Nothing, not an empty array, when no cached author belongs to the book.
         ''' </summary>
         Public Function GetAuthors(ByVal BookId As Integer) As Author()
-            Dim Authors2 As New ArrayList
+            Dim BookAuthors As New ArrayList
             Dim I As Integer
 
             If Authors.Count > 0 Then
                 For I = 0 To Authors.Count - 1
-                    If DirectCast(Authors(I), Author).PKBookId = BookId Then Authors2.Add(Authors(I))
+                    If DirectCast(Authors(I), Author).PKBookId = BookId Then BookAuthors.Add(Authors(I))
                 Next
 
-                If Authors2.Count > 0 Then Return DirectCast(Authors2.ToArray(GetType(Author)), Author())
+                If BookAuthors.Count > 0 Then Return DirectCast(BookAuthors.ToArray(GetType(Author)), Author())
             End If
         End Function
 

@@ -12,7 +12,7 @@ Namespace DataAccess
 		''' Returns the first row matching both keys, or Nothing if there is none.
 		''' </summary>
 		Public Shared Function SelectByNameAndBookId(ByVal Name As String, ByVal BookId As Integer) As Business.Author
-			Dim au As Business.Author
+			Dim Item As Business.Author
 			Dim Reader As System.Data.OleDb.OleDbDataReader
 			Dim Command As System.Data.OleDb.OleDbCommand
 
@@ -22,7 +22,7 @@ Namespace DataAccess
 				Command.Parameters.Add("@BookId", OleDbType.Integer).Value = BookId
 				Reader = Command.ExecuteReader
 				If Reader.Read Then
-					au = New Business.Author(Reader.Item("Name"), Reader.Item("BookId"))
+					Item = New Business.Author(Reader.Item("Name"), Reader.Item("BookId"))
 				End If
 			Finally
 				' The reader is closed even when the query fails, because the shared connection
@@ -34,11 +34,11 @@ Namespace DataAccess
 					Command.Dispose()
 				End If
 			End Try
-			Return au
+			Return Item
 		End Function
 		Public Shared Function SelectByBookId(ByVal BookId As Integer) As Business.Author()
-			Dim set1 As New ArrayList
-			Dim au As Business.Author
+			Dim List As New ArrayList
+			Dim Item As Business.Author
 			Dim Reader As System.Data.OleDb.OleDbDataReader
 			Dim Command As System.Data.OleDb.OleDbCommand
 
@@ -47,8 +47,8 @@ Namespace DataAccess
 				Command.Parameters.Add("@BookId", BookId)
 				Reader = Command.ExecuteReader
 				While Reader.Read
-					au = New Business.Author(Reader.Item("Name"), Reader.Item("BookId"))
-					set1.Add(au)
+					Item = New Business.Author(Reader.Item("Name"), Reader.Item("BookId"))
+					List.Add(Item)
 				End While
 			Finally
 				If Reader IsNot Nothing Then
@@ -59,15 +59,15 @@ Namespace DataAccess
 				End If
 			End Try
 			' No rows gives Nothing rather than an empty array, so callers must check for it.
-			If set1.Count > 0 Then
-				Return set1.ToArray(GetType(Business.Author))
+			If List.Count > 0 Then
+				Return List.ToArray(GetType(Business.Author))
 			Else
 				Return Nothing
 			End If
 		End Function
 		Public Shared Function SelectAll() As Business.Author()
-			Dim set1 As New ArrayList
-			Dim au As Business.Author
+			Dim List As New ArrayList
+			Dim Item As Business.Author
 			Dim Reader As System.Data.OleDb.OleDbDataReader
 			Dim Command As System.Data.OleDb.OleDbCommand
 
@@ -79,8 +79,8 @@ Namespace DataAccess
 															 "WHERE Book.Active=True", MyConnection)
 				Reader = Command.ExecuteReader
 				While Reader.Read
-					au = New Business.Author(Reader.Item("Name"), Reader.Item("BookId"))
-					set1.Add(au)
+					Item = New Business.Author(Reader.Item("Name"), Reader.Item("BookId"))
+					List.Add(Item)
 				End While
 			Finally
 				If Reader IsNot Nothing Then
@@ -90,14 +90,14 @@ Namespace DataAccess
 					Command.Dispose()
 				End If
 			End Try
-			If set1.Count > 0 Then
-				Return set1.ToArray(GetType(Business.Author))
+			If List.Count > 0 Then
+				Return List.ToArray(GetType(Business.Author))
 			Else
 				Return Nothing
 			End If
 		End Function
 		Public Shared Function SelectDistinctNames() As String()
-			Dim set1 As New ArrayList
+			Dim List As New ArrayList
 			Dim Reader As System.Data.OleDb.OleDbDataReader
 			Dim Command As System.Data.OleDb.OleDbCommand
 
@@ -108,7 +108,7 @@ Namespace DataAccess
 															 "WHERE Book.Active=True", MyConnection)
 				Reader = Command.ExecuteReader
 				While Reader.Read
-					set1.Add(Reader.Item("Name"))
+					List.Add(Reader.Item("Name"))
 				End While
 			Finally
 				If Reader IsNot Nothing Then
@@ -118,8 +118,8 @@ Namespace DataAccess
 					Command.Dispose()
 				End If
 			End Try
-			If set1.Count > 0 Then
-				Return set1.ToArray(GetType(String))
+			If List.Count > 0 Then
+				Return List.ToArray(GetType(String))
 			Else
 				Return Nothing
 			End If
