@@ -279,11 +279,11 @@ Public Class Main
                     'Select the relevant node based on which view currently
                     Select Case SelectedItem.ImageIndex
 
-                        Case 7 : TreeviewCover1.SelectNode(eNodeSelection.LastRead)
-                        Case 8 : TreeviewCover1.SelectNode(eNodeSelection.MostPopular)
-                        Case 9 : TreeviewCover1.SelectNode(eNodeSelection.Newest)
-                        Case 1 : TreeviewCover1.SelectNode(eNodeSelection.AllBooks)
-                        Case 2 : TreeviewCover1.SelectNode(eNodeSelection.Authors)
+                        Case TreeviewCover.ImageIndexes.Auto_LastRead : TreeviewCover1.SelectNode(eNodeSelection.LastRead)
+                        Case TreeviewCover.ImageIndexes.Auto_MostPopular : TreeviewCover1.SelectNode(eNodeSelection.MostPopular)
+                        Case TreeviewCover.ImageIndexes.Auto_Newest : TreeviewCover1.SelectNode(eNodeSelection.Newest)
+                        Case TreeviewCover.ImageIndexes.Library_AllBooks : TreeviewCover1.SelectNode(eNodeSelection.AllBooks)
+                        Case TreeviewCover.ImageIndexes.Library_Authors : TreeviewCover1.SelectNode(eNodeSelection.Authors)
 
                     End Select
 
@@ -493,21 +493,21 @@ Public Class Main
                 With ListviewObject
                     .Text = "Last Read"
                     .SubItems.Add("The 100 Ebooks last opened.")
-                    .ImageIndex = 7
+                    .ImageIndex = TreeviewCover.ImageIndexes.Auto_LastRead
                 End With
                 Library_Listview.Items.Add(ListviewObject)
                 ListviewObject = New ExtendedListviewItem
                 With ListviewObject
                     .Text = "Most Popular"
                     .SubItems.Add("The 100 Ebooks that have been read the most.")
-                    .ImageIndex = 8
+                    .ImageIndex = TreeviewCover.ImageIndexes.Auto_MostPopular
                 End With
                 Library_Listview.Items.Add(ListviewObject)
                 ListviewObject = New ExtendedListviewItem
                 With ListviewObject
                     .Text = "Newest"
                     .SubItems.Add("The 100 Ebooks  most recently added to the library.")
-                    .ImageIndex = 9
+                    .ImageIndex = TreeviewCover.ImageIndexes.Auto_Newest
                 End With
                 Library_Listview.Items.Add(ListviewObject)
 
@@ -546,14 +546,14 @@ Public Class Main
                 With ListviewObject
                     .Text = "All Books"
                     .SubItems.Add("All Ebooks that exist in the library.")
-                    .ImageIndex = 1
+                    .ImageIndex = TreeviewCover.ImageIndexes.Library_AllBooks
                 End With
                 Library_Listview.Items.Add(ListviewObject)
                 ListviewObject = New ExtendedListviewItem
                 With ListviewObject
                     .Text = "Authors"
                     .SubItems.Add("All Ebooks that exist in the library, grouped by Author.")
-                    .ImageIndex = 2
+                    .ImageIndex = TreeviewCover.ImageIndexes.Library_Authors
                 End With
                 Library_Listview.Items.Add(ListviewObject)
 
@@ -606,7 +606,7 @@ Public Class Main
                         LvObject = New ExtendedListviewItem
                         With LvObject
                             .Text = c.Name
-                            .ImageIndex = 10
+                            .ImageIndex = TreeviewCover.ImageIndexes.CollectionsLeaf
                             ' The collection id in Tag is what InvokeListviewItemAction passes to
                             ' SelectCollectionNode.
                             .Tag = c.PKCollectionId

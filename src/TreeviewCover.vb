@@ -14,7 +14,7 @@ Partial Public Class TreeviewCover
 
     ''' <summary>
     ''' Index of each node's image in ImageList1, which also marks the node's role. Main's Children
-    ''' and Collections views reuse the list with the fixed values 1, 2, 7, 8, 9 and 10.
+    ''' and Collections views reuse the list and these indexes.
     ''' </summary>
     Public Enum ImageIndexes
         AutosFolder = 0
